@@ -31,7 +31,7 @@ Public Class frmMain
     End Sub
 
     Private Sub mnuHelpManual_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelpManual.Click
-        Process.Start(basNetKyoutuu.Get_AppPath2() & "\manual.pdf")
+        Open_File(basNetKyoutuu.Get_AppPath2() & "\manual.pdf")
     End Sub
 
 #End Region
@@ -70,7 +70,7 @@ Public Class frmMain
             intRtn = Get_Sys() 'システム設定
             intRtn = Get_Sys_ORCA2() 'ORCA関連システム設定
 
-            mnuHelpManual.Enabled = System.IO.File.Exists(basNetKyoutuu.Get_AppPath & "\manual.pdf")
+            mnuHelpManual.Enabled = System.IO.File.Exists(basNetKyoutuu.Get_AppPath2 & "\manual.pdf")
 
             ' On first run the settings dialog must come before the connection string is built
             ' from those settings.
