@@ -33,7 +33,7 @@ Public Class OutputTests
     <Fact>
     Public Sub Preview_FillsTemplate_FortyRowsAPage()
         WriteIni()
-        Exec("TRUNCATE tbl_ptnum, tbl_ptinf, tbl_jyurrk, tbl_hkncombi, tbl_pthkninf")
+        ClearTables()
         For intId As Integer = 1 To 45
             AddPatient(intId, "カナ" & (100 - intId), "20260101", "06130012", "0", "20261110")
         Next

@@ -1,7 +1,7 @@
 Public Class SearchTests
     ''' <summary>2026年11月に載るのは 1（2回受診）と 2（月末受診）。3 は1日に確認済み、4 は保険者番号なし、5 は保険外、6 は翌月、7 は前月。</summary>
     Public Shared Sub AddNovemberPatients()
-        Exec("TRUNCATE tbl_ptnum, tbl_ptinf, tbl_jyurrk, tbl_hkncombi, tbl_pthkninf")
+        ClearTables()
         AddPatient(1, "タナカ イチロウ", "20261001", "06130012", "0", "20261105", "20261120")
         AddPatient(2, "サトウ ハナコ", "20260930", "06130012", "0", "20261130")
         AddPatient(3, "アベ ジロウ", "20261101", "06130012", "0", "20261110")

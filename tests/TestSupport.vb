@@ -57,6 +57,10 @@ Friend Module TestSupport
         Next
     End Sub
 
+    Public Sub ClearTables()
+        Exec("TRUNCATE tbl_ptnum, tbl_ptinf, tbl_jyurrk, tbl_hkncombi, tbl_pthkninf")
+    End Sub
+
     Public Sub Exec(ByVal strSQL As String, ByVal ParamArray objValues() As Object)
         Using cn As New Npgsql.NpgsqlConnection("Host=127.0.0.1;Database=orca;Username=orca;Password=orca"), cmd As New Npgsql.NpgsqlCommand(strSQL, cn)
             For intCnt As Integer = 0 To objValues.Length - 1
@@ -89,7 +93,7 @@ Friend Class Dialogs
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If f.Modal AndAlso f.Visible AndAlso handled.Add(f) Then
                 Dim fi As Reflection.FieldInfo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                Texts.Add(If(fi Is Nothing, f.Text, CStr(fi?.GetValue(f))))
+                Texts.Add(If(fi Is Nothing, f.Text, CStr(fi.GetValue(f))))
                 Dim answer As Action(Of Form) = If(answers.Count > 0, answers.Dequeue(), Cancel)
                 f.BeginInvoke(New Action(Sub()
                     Try
