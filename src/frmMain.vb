@@ -92,7 +92,7 @@ Public Class frmMain
             ' before any search.
             txtSMonth.Value = Date.Today
         Catch ex As Exception
-            If ex.Message.IndexOf("接続の確立に失敗") > 0 Then
+            If ex.Message.IndexOf("接続の確立に失敗") >= 0 Then
                 MessageBox.Show("ORCAに接続できません。", "ORCA接続エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 NpgsqlConnOpen = False
             Else
@@ -206,7 +206,7 @@ Public Class frmMain
             intRtn = Set_Data(strWWSQLBase & strWWSQL1 & strWWSQL2 & strWWSQL3)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "エラー発生", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
 
     End Sub
