@@ -19,7 +19,7 @@ Module basORCA2
     ''' <summary>
     ''' ORCA設定を保存するINIファイル（プログラムのフォルダのプログラム名.ini）
     ''' </summary>
-    Private Function Get_INIPath_ORCA2() As String
+    Friend Function Get_INIPath_ORCA2() As String
         Return System.IO.Path.Combine(Get_AppPath2(), Get_AppExeName2() & ".ini")
     End Function
 

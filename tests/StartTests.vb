@@ -14,7 +14,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub FirstRun_AsksForSettings_SavesThem_AndNextStartUsesThem()
-        IO.File.Delete(IniPath())
+        IO.File.Delete(Get_INIPath_ORCA2())
         Using dlg As New Dialogs(Trial, Ok, Sub(d)
             Dim s As frmORCASetting2_2 = CType(d, frmORCASetting2_2)
             Assert.Equal({"", "5432", "orca", "orca"}, {s.txtIPAddress.Text, s.txtPort.Text, s.txtDatabase.Text, s.txtUser.Text})
@@ -60,7 +60,7 @@ Public Class StartTests
             f.mnuToolORCA.PerformClick()
             f.Close()
         End Using
-        Assert.Equal({"127.0.0.1", "5432", "orca2"}, {"IPAddress", "Port", "Database"}.Select(Function(k) Get_INI(IniPath(), "ORCA", k, "")))
+        Assert.Equal({"127.0.0.1", "5432", "orca2"}, {"IPAddress", "Port", "Database"}.Select(Function(k) Get_INI(Get_INIPath_ORCA2(), "ORCA", k, "")))
     End Sub
 
     <Fact>

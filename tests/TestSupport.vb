@@ -26,12 +26,8 @@ Friend Module TestSupport
         Return f
     End Function
 
-    Public Function IniPath() As String
-        Return Get_AppPath2() & "/" & Get_AppExeName2() & ".ini"
-    End Function
-
     Public Sub WriteIni(Optional ByVal intPort As Integer = 5432)
-        IO.File.WriteAllLines(IniPath(), {"[ORCA]", "IPAddress=127.0.0.1", "Port=" & intPort, "Password=orca"})
+        IO.File.WriteAllLines(Get_INIPath_ORCA2(), {"[ORCA]", "IPAddress=127.0.0.1", "Port=" & intPort, "Password=orca"})
     End Sub
 
     ''' <summary>action が xdg-open に渡したファイル</summary>
