@@ -1,4 +1,3 @@
-Imports System.Text
 Module basORCA_Hoken_Kakunin
 #Region "システム処理"
     ''' <summary>
@@ -9,14 +8,8 @@ Module basORCA_Hoken_Kakunin
     Public Function Get_Sys() As Integer
         '返り値
         Get_Sys = 0
-        Dim ret As Integer
-        Dim strData As New StringBuilder
-        Dim strSize As Integer
-        Dim strDefault As String
         Dim strINIPath As String
 
-        '初期化
-        strData.Capacity = 256
         '値を取得するINIファイルのパスを生成
         strINIPath = basNetKyoutuu.Get_AppPath2
         ' Add a backslash only when the folder lacks one, so exactly one separator precedes the
@@ -37,7 +30,6 @@ Module basORCA_Hoken_Kakunin
     Public Function Put_Sys() As Integer
         ' Nothing else assigns the result, so this routine returns 0.
         Put_Sys = 0
-        Dim ret As Integer
         Dim strINIPath As String
 
         '値を取得するINIファイルのパスを生成
