@@ -109,19 +109,15 @@ Public Class frmMain
     Private Function Print_Start() As Integer
         Dim strPrintData() As String
         Dim strFieldData() As String
-        Dim intCnt As Integer
         Dim intRtn As Integer
-        Dim intDetailStart As Integer
         Dim intDetailEnd As Integer
         Dim datJH As Date
 
-        intDetailStart = 1
         ReDim strPrintData(10)
 
         ReDim strFieldData(11)
-        intCnt = 0
         datJH = txtSMonth.Value
-        strPrintData(intCnt) = ""
+        strPrintData(0) = ""
         strPrintData(1) = "J1," & Convert_Date_Wareki(Date.Today, 1)
         strPrintData(2) = "B3," & datJH.ToString("yyyy年M月分")
 
